@@ -1,4 +1,4 @@
-<%@ Control Language="VB" AutoEventWireup="false" CodeFile="TradeFinanceSGGrid.ascx.vb" Inherits="UserControls_TradeFinanceSGGrid" %>
+<%@ Control Language="VB" AutoEventWireup="false" CodeBehind="TradeFinanceSGGrid.ascx.vb" Inherits="UserControls_TradeFinanceSGGrid" %>
 
 <script>
     $(function() {
