@@ -10,7 +10,6 @@ Namespace Pelravia.Bank
     Public Class AdConnectionInfo
         Public ReadOnly ConnectionString As String
 
-        ' Takes the connection string of that name from Web.config.
         Public Sub New(ByVal name As String)
             ConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings(name).ConnectionString
         End Sub

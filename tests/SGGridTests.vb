@@ -16,7 +16,6 @@ Public Class SGGridTests
         _driver.Navigate().GoToUrl("http://localhost:8080/Default.aspx?status=Pending&account=100")
     End Sub
 
-    ' The text of each SG row, its cells separated by spaces.
     Private Function Rows() As List(Of String)
         Return _driver.FindElements(By.XPath("//tr[td//span[@class='lc_link']]")).Select(Function(row) row.Text).ToList()
     End Function
@@ -32,6 +31,9 @@ Public Class SGGridTests
     <Fact>
     Public Sub PageTwoShowsTheRest()
         _driver.FindElement(By.LinkText("2")).Click()
+        ' The pager posts back after Click returns: wait for page 2's link to page 1.
+        _driver.Manage().Timeouts().ImplicitWait = TimeSpan.FromSeconds(10)
+        _driver.FindElement(By.LinkText("1"))
         Assert.Equal({"SG1011", "SG1012", "SG1013"}, Rows().Select(Function(row) row.Split(" "c)(0)))
     End Sub
 
