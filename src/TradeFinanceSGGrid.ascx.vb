@@ -72,7 +72,7 @@ Partial Public Class UserControls_TradeFinanceSGGrid
 
     End Sub
 
-    Protected Sub uxLCTaskGrid_PageIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewPageEventArgs) Handles uxSGTaskGrid.PageIndexChanging
+    Protected Sub uxSGTaskGrid_PageIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewPageEventArgs) Handles uxSGTaskGrid.PageIndexChanging
         uxSGTaskGrid.PageIndex = e.NewPageIndex
         ' This table exists only after LoadOngoingTasks has run. If that call failed, the grid
         ' binds to Nothing.
