@@ -1,5 +1,4 @@
 Imports Pelravia.Bank
-Imports System.Text
 
 Partial Public Class UserControls_TradeFinanceSGGrid
     Inherits System.Web.UI.UserControl
@@ -54,7 +53,6 @@ Partial Public Class UserControls_TradeFinanceSGGrid
         paramList = New Dictionary(Of String, Object)
         ds = New DataSet
 
-        Dim str As New StringBuilder
         sp = "pr_hd_sg_GetSgList"
         options.StoredProcedureName = sp
         options.StoredProcedureParamList = paramList
