@@ -47,14 +47,11 @@ Partial Public Class UserControls_TradeFinanceSGGrid
     Public Sub LoadOngoingTasks()
         Dim options As AdDataAccessOptions
         Dim paramList As Dictionary(Of String, Object)
-        Dim sp As String
         Dim ds As DataSet
         options = New AdDataAccessOptions
         paramList = New Dictionary(Of String, Object)
-        ds = New DataSet
 
-        sp = "pr_hd_sg_GetSgList"
-        options.StoredProcedureName = sp
+        options.StoredProcedureName = "pr_hd_sg_GetSgList"
         options.StoredProcedureParamList = paramList
         ' The account comes from the session. The filter comes from SGStatus, which should be set
         ' before loading.
