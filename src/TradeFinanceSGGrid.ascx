@@ -14,7 +14,7 @@
         <asp:TemplateField HeaderStyle-HorizontalAlign="Center" HeaderStyle-CssClass="grid-1">
             <ItemTemplate>
                 <a href='#'>
-                    <asp:Label ID="Label11" CssClass="lc_link" Text='<%# Eval("SGID") %>' runat="server" />
+                    <asp:Label ID="uxSGIDLabel" CssClass="lc_link" Text='<%# Eval("SGID") %>' runat="server" />
                 </a>
             </ItemTemplate>
         </asp:TemplateField>
